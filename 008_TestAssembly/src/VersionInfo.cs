@@ -1,0 +1,20 @@
+namespace TestAssembly
+{
+    public class VersionInfo
+    {
+        public VersionInfo()
+        {
+
+        }
+
+        public string Description
+        {
+            get
+            {
+                // Returns the assembly containing this class, not the calling program's.
+                System.Reflection.Assembly _ass = System.Reflection.Assembly.GetExecutingAssembly();
+                return "FULLNAME = " + _ass.FullName;
+            }
+        }
+    }
+}

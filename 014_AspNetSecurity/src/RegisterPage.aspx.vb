@@ -1,0 +1,31 @@
+Imports System.Web.UI.WebControls
+
+Public Class RegisterPage
+	Inherits System.Web.UI.Page
+
+#Region " Web Form Designer Generated Code "
+
+	'This call is required by the Web Form Designer.
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+
+	End Sub
+
+	Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Init
+		'CODEGEN: This method call is required by the Web Form Designer
+		'Do not modify it using the code editor.
+		InitializeComponent()
+	End Sub
+
+#End Region
+
+	Protected WithEvents txtUsername As TextBox
+	Protected WithEvents txtPassword As TextBox
+	Protected WithEvents chkRemember As CheckBox
+	Protected WithEvents btnLogin As Button
+	Protected WithEvents txtPassword2 As TextBox
+
+	Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+		'Put user code to initialize the page here
+	End Sub
+
+End Class
