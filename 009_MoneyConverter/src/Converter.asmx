@@ -1,0 +1,1 @@
+<%@ WebService Language="vb" Codebehind="Converter.asmx.vb" Class="MoneyConverter.Converter" %>

@@ -1,0 +1,1 @@
+<%@ WebService Language="vb" Codebehind="SampleService.asmx.vb" Class="MoneyConverter.SampleService" %>
