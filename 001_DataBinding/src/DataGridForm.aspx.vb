@@ -170,7 +170,28 @@ Public Class DataGridForm
     End Sub
 
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
-
+        ' Write the Titles rows changed or deleted in the grid back to the database
+        Dim cn As New System.Data.OleDb.OleDbConnection(OledbPubsConnString)
+        Dim dr As DataRow
+        cn.Open()
+        For Each dr In ds.Tables("Titles").Rows
+            If dr.RowState = DataRowState.Modified Then
+                Dim cmd As New System.Data.OleDb.OleDbCommand( _
+                     "UPDATE Titles SET title=?, pub_id=?, type=?, price=? WHERE title_id=?", cn)
+                cmd.Parameters.Add("@title", dr("title"))
+                cmd.Parameters.Add("@pub_id", dr("pub_id"))
+                cmd.Parameters.Add("@type", dr("type"))
+                cmd.Parameters.Add("@price", dr("price"))
+                cmd.Parameters.Add("@title_id", dr("title_id"))
+                cmd.ExecuteNonQuery()
+            ElseIf dr.RowState = DataRowState.Deleted Then
+                Dim cmd As New System.Data.OleDb.OleDbCommand("DELETE FROM Titles WHERE title_id=?", cn)
+                cmd.Parameters.Add("@title_id", dr("title_id", DataRowVersion.Original))
+                cmd.ExecuteNonQuery()
+            End If
+        Next
+        cn.Close()
+        ds.AcceptChanges()
     End Sub
 
     Private Sub dgrTitles_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgrTitles.SortCommand

@@ -103,6 +103,7 @@ Public Class DataListForm
         End If
         Dim cmd As New System.Data.OleDb.OleDbCommand("DELETE Titles WHERE title_id=?", cn)
         cmd.Parameters.Add("@title_id", title_id)
+        cmd.ExecuteNonQuery()
         BindBookList()
     End Sub
 

@@ -1,0 +1,2 @@
+<%@ Control Language="vb" %>
+<div style="color:black;background-color:yellow"><%# DataBinder.Eval(CType(NamingContainer, DataListItem).DataItem, "title") %></div>

@@ -1,0 +1,2 @@
+<%@ Control Language="vb" %>
+<div style="color:blue;background-color:orange"><%# DataBinder.Eval(CType(NamingContainer, DataListItem).DataItem, "title") %></div>

@@ -1,0 +1,2 @@
+<%@ Control Language="vb" %>
+<div style="color:blue;background-color:white"><%# DataBinder.Eval(CType(NamingContainer, DataListItem).DataItem, "title") %></div>
