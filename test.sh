@@ -3,7 +3,7 @@
 # and runs every test under Mono. Starts Xvfb when no DISPLAY is set. Exits non-zero on a failure.
 set -eu
 cd "$(dirname "$0")"
-packages="mono-complete nginx-light mono-fastcgi-server4 xvfb xauth"
+packages="mono-complete nginx-light mono-fastcgi-server4 xvfb xauth xdotool"
 if ! dpkg -s $packages >/dev/null 2>&1; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $packages >/dev/null

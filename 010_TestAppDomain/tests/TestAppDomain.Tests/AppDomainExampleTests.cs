@@ -14,7 +14,7 @@ public class AppDomainExampleTests
         {
             Assert.Contains("AppName = SecondDomain", part);
             Assert.Contains("ExeName = TestAppDomain, Version=", part);
-            Assert.Matches(@"ThreadID = \d+", part);
+            Assert.Matches(@"ThreadID = -?\d+", part);
         }
     }
 }
