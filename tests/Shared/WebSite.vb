@@ -6,6 +6,7 @@ Public Class WebSite
     Public ReadOnly BaseUrl As String
     Public Cookies As New System.Net.CookieContainer()
     Public LastUrl As Uri, LastPage As String, LastStatus As Integer
+    Public UserAgent As String ' the browser the requests come from (Nothing: no User-Agent header)
     Private ReadOnly proc As Process
 
     ' part: "005"; page: what to ask for until the site answers (its first request compiles it)
@@ -36,6 +37,7 @@ Public Class WebSite
     Public Function Post(path As String, body As String, Optional contentType As String = "application/x-www-form-urlencoded", Optional soapAction As String = Nothing) As String
         Dim req = CType(System.Net.WebRequest.Create(New Uri(New Uri(BaseUrl), path)), System.Net.HttpWebRequest)
         req.CookieContainer = Cookies
+        req.UserAgent = UserAgent
         req.Timeout = 240000
         req.ReadWriteTimeout = 240000
         If soapAction IsNot Nothing Then req.Headers("SOAPAction") = soapAction
