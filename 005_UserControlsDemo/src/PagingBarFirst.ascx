@@ -1,0 +1,6 @@
+<%@ Control Language="vb" AutoEventWireup="false" Inherits="UserControlsDemo.PagingBarFirst" %>
+<asp:Button id="btnFirst" runat="server" Text="First" />
+<asp:Button id="btnPrevious" runat="server" Text="Previous" />
+Page <asp:Literal id="litNumber" runat="server" Text="1" />
+<asp:Button id="btnNext" runat="server" Text="Next" />
+<asp:Button id="btnLast" runat="server" Text="Last" />
