@@ -322,6 +322,8 @@ Partial Public Class Imaging
         ' that every drawing record is written to sample.emf.
         mf.Dispose()
         mf = Nothing
+        gr.ReleaseHdc()
+        gr.Dispose()
 
         MessageBox.Show("The Sample.emf file has been created")
 

@@ -177,10 +177,10 @@ Partial Public Class Typography
         Dim defFont As New Font("Arial", 12)
         ' this StringFormat object aligns text vertically
         Dim vertFormat As New StringFormat
-        ' With DirectionVertical the text runs top to bottom, starting at the given point.
+        ' With DirectionVertical the text runs top to bottom, from the top left of the given area.
         vertFormat.FormatFlags = StringFormatFlags.DirectionVertical
         ' print the string inside the usable area
-        g.DrawString(str, defFont, Brushes.Black, 20, 20, vertFormat)
+        g.DrawString(str, defFont, Brushes.Black, New RectangleF(20, 20, Me.ClientSize.Width - 20, Me.ClientSize.Height - 20), vertFormat)
 
         ' release all resources
         defFont.Dispose()
@@ -201,7 +201,7 @@ Partial Public Class Typography
         Dim message As String = tab & "Column 1" & tab & "Column 2" & tab & _
             "Column 3" & newline & "Row 1" & tab & "Cell (1,1)" & tab & _
             "Cell (1,2)" & tab & "Cell (1,3)" & newline & "Row 2" & tab & _
-            "Cell (2,1)" & tab & "Cell (2,2)" & tab & "Cell (3,3)" & newline
+            "Cell (2,1)" & tab & "Cell (2,2)" & tab & "Cell (2,3)" & newline
 
         ' create a Font object and a StringFormat object
         Dim courierFont As New Font("Arial", 12)
