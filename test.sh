@@ -3,7 +3,7 @@
 # and runs every test under Mono. Starts Xvfb when no DISPLAY is set. Exits non-zero on a failure.
 set -eu
 cd "$(dirname "$0")"
-packages="mono-complete nginx-light mono-fastcgi-server4 xvfb xauth xdotool"
+packages="mono-complete nginx-light mono-fastcgi-server4 xvfb xauth xdotool fonts-liberation"
 if ! dpkg -s $packages >/dev/null 2>&1; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $packages >/dev/null
@@ -18,10 +18,14 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 2
 fi
 results=$(mktemp -d)
-status=0
-mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \
-  $(ls -d */tests/*/bin/Debug/net48/*.Tests.dll) -parallel none -noshadow -xml "$results/all.xml" || status=$?
-grep -o '<assembly [^>]*>' "$results/all.xml" | awk '
+status=0 i=0
+# one runner process per test assembly, run in the runner's own domain: no domain is unloaded
+for dll in */tests/*/bin/Debug/net48/*.Tests.dll; do
+  i=$((i + 1))
+  mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe \
+    "$dll" -parallel none -noshadow -appdomains denied -xml "$results/$i.xml" || status=$?
+done
+cat "$results"/*.xml | grep -o '<assembly [^>]*>' | awk '
   { match($0, / passed="[0-9]+"/); p += substr($0, RSTART + 9, RLENGTH - 10)
     match($0, / failed="[0-9]+"/); f += substr($0, RSTART + 9, RLENGTH - 10)
     match($0, / errors="[0-9]+"/); f += substr($0, RSTART + 9, RLENGTH - 10) }

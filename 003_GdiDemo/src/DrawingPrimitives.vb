@@ -12,18 +12,17 @@ Partial Public Class DrawingPrimitives
 
     Private Sub mnuLines_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLines.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         g.DrawLine(Pens.Black, 20, 20, 300, 20)
-        ' A pen sets the width, the dash style and the shape of the line ends.
+        ' A pen sets the width and the dash style.
         Dim myPen As Pen = New Pen(Color.Red, 5)
         g.DrawLine(myPen, 20, 60, 300, 60)
         myPen.DashStyle = DashStyle.Dash
         g.DrawLine(myPen, 20, 100, 300, 100)
         myPen.DashStyle = DashStyle.Solid
         myPen.Width = 12
-        myPen.StartCap = LineCap.RoundAnchor
-        myPen.EndCap = LineCap.ArrowAnchor
         g.DrawLine(myPen, 40, 150, 280, 150)
         myPen.Dispose()
         g.Dispose()
@@ -31,6 +30,7 @@ Partial Public Class DrawingPrimitives
 
     Private Sub mnuRectangles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRectangles.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         Dim myPen As Pen = New Pen(Color.Green, 3)
@@ -45,6 +45,7 @@ Partial Public Class DrawingPrimitives
 
     Private Sub mnuPolygons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPolygons.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         Dim pts As Point() = New Point() {New Point(20, 100), New Point(100, 20), _

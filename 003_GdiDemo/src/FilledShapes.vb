@@ -14,6 +14,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuRectangles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRectangles.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         ' CreateGraphics returns a new object on each call, so each handler disposes its own.
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
@@ -28,6 +29,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuPolygons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPolygons.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         ' The five points trace a star whose inner pentagon is crossed twice; Alternate leaves
@@ -41,6 +43,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuBrushes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBrushes.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         ' With three arguments, alpha is 255, so the fill is opaque.
@@ -52,6 +55,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuHatchBrushes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHatchBrushes.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         Dim myHBrush As HatchBrush
@@ -91,6 +95,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuLinearGradientBrushes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLinearGradientBrushes.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         Dim linGrBrush As LinearGradientBrush = New LinearGradientBrush(New Rectangle(0, 0, 200, 100), Color.Blue, Color.Black, LinearGradientMode.ForwardDiagonal)
@@ -104,6 +109,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuTextureBrushes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTextureBrushes.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         ' PictureBox1 is hidden and serves only as the source image for these brushes.
@@ -124,6 +130,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuPathGradientBrushes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPathGradientBrushes.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         Dim path As GraphicsPath = New GraphicsPath()
@@ -156,6 +163,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuRegions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRegions.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         Dim rg As Region = New Region(New Rectangle(20, 20, 300, 300))
@@ -190,6 +198,7 @@ Partial Public Class FilledShapes
 
     Private Sub mnuAlphaBlending_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuALphaBlending.Click
         System.Threading.Thread.Sleep(400)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
         g.FillRectangle(Brushes.Green, 20, 20, 200, 200)

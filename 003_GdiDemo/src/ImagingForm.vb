@@ -92,6 +92,7 @@ Partial Public Class Imaging
         ' this slows down a bit execution to avoid clearing
         ' the form immediately after clicking on the menu
         Thread.Sleep(400)
+        Application.DoEvents()
 
         Dim gr As Graphics
         gr = Me.CreateGraphics()
@@ -131,6 +132,7 @@ Partial Public Class Imaging
         ' this slows down a bit execution to avoid clearing
         ' the form immediately after clicking on the menu
         Thread.Sleep(400)
+        Application.DoEvents()
 
         Dim gr As Graphics
         gr = Me.CreateGraphics()
@@ -172,6 +174,7 @@ Partial Public Class Imaging
         ' this slows down a bit execution to avoid clearing
         ' the form immediately after clicking on the menu
         Thread.Sleep(400)
+        Application.DoEvents()
 
         Dim gr As Graphics
         gr = Me.CreateGraphics()
@@ -259,6 +262,7 @@ Partial Public Class Imaging
         ' this slows down a bit execution to avoid clearing
         ' the form immediately after clicking on the menu
         Thread.Sleep(400)
+        Application.DoEvents()
 
         Dim gr As Graphics
         gr = Me.CreateGraphics()
@@ -295,6 +299,7 @@ Partial Public Class Imaging
         ' this slows down a bit execution to avoid clearing
         ' the form immediately after clicking on the menu
         Thread.Sleep(400)
+        Application.DoEvents()
 
         ' in this example we don't clear the client area of this form
         Dim gr As Graphics
@@ -335,6 +340,7 @@ Partial Public Class Imaging
         ' this slows down a bit execution to avoid clearing
         ' the form immediately after clicking on the menu
         Thread.Sleep(400)
+        Application.DoEvents()
 
         Dim gr As Graphics
         gr = Me.CreateGraphics()

@@ -11,6 +11,7 @@ Public Class Transformations
 
     Private Sub mnuTranslateRotate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTranslateRotate.Click
         System.Threading.Thread.Sleep(400) ' freeze while menu disappears
+        Application.DoEvents()
 
         ' Drawing outside Paint is erased by the next repaint.
         Dim g As Graphics = CreateGraphics()

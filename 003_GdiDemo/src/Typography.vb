@@ -15,6 +15,7 @@ Partial Public Class Typography
     End Sub
 
     Private Sub mnuEnumerateFonts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEnumerateFonts.Click
+        Application.DoEvents()
         ' create a Graphics object and clear the form
         Dim g As Graphics = CreateGraphics()
         ' Output drawn through CreateGraphics is not kept by the form. The next repaint, such as
@@ -45,6 +46,7 @@ Partial Public Class Typography
     Private Sub mnuFontStyles_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFontStyles.Click
         ' create a Graphics object and clear the form
         Thread.Sleep(500)
+        Application.DoEvents()
         Dim g As Graphics = CreateGraphics()
         g.Clear(Color.White)
 
@@ -110,6 +112,7 @@ Partial Public Class Typography
     Private Sub mnuTextureBrush_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuTextureBrush.Click
         ' create a Graphics object and clear the form
         Thread.Sleep(500)
+        Application.DoEvents()
         Dim g As Graphics = CreateGraphics()
         g.Clear(Color.White)
 
@@ -131,6 +134,7 @@ Partial Public Class Typography
     Private Sub mnuAlignedText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAlignedText.Click
         ' create a Graphics object and clear the form
         Thread.Sleep(500)
+        Application.DoEvents()
         Dim g As Graphics = CreateGraphics()
         g.Clear(Color.White)
 
@@ -168,6 +172,7 @@ Partial Public Class Typography
     Private Sub mnuVerticalText_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuVerticalText.Click
         ' create a Graphics object and clear the form
         Thread.Sleep(500)
+        Application.DoEvents()
         Dim g As Graphics = CreateGraphics()
         g.Clear(Color.White)
 
@@ -177,10 +182,11 @@ Partial Public Class Typography
         Dim defFont As New Font("Arial", 12)
         ' this StringFormat object aligns text vertically
         Dim vertFormat As New StringFormat
-        ' With DirectionVertical the text runs top to bottom, from the top left of the given area.
+        ' With DirectionVertical the text runs top to bottom.
         vertFormat.FormatFlags = StringFormatFlags.DirectionVertical
         ' print the string inside the usable area
-        g.DrawString(str, defFont, Brushes.Black, New RectangleF(20, 20, Me.ClientSize.Width - 20, Me.ClientSize.Height - 20), vertFormat)
+        g.DrawString(str, defFont, Brushes.Black, New RectangleF(20, 20, _
+            Me.ClientSize.Width - 20, Me.ClientSize.Height - 20), vertFormat)
 
         ' release all resources
         defFont.Dispose()
@@ -190,6 +196,7 @@ Partial Public Class Typography
     Private Sub mnuTabStops_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuTabStops.Click
         ' create a Graphics object and clear the form
         Thread.Sleep(500)
+        Application.DoEvents()
         Dim g As Graphics = CreateGraphics()
         g.Clear(Color.White)
 
@@ -222,6 +229,7 @@ Partial Public Class Typography
     Private Sub mnuAntialiasing_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAntialiasing.Click
         ' create a Graphics object and clear the form
         Thread.Sleep(500)
+        Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()
         g.Clear(Color.White)
 

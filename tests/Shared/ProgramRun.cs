@@ -9,7 +9,7 @@ namespace Tests.Shared
     {
         public static string Output(string exeName)
         {
-            string exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exeName);
+            string exe = Path.Combine(Path.GetDirectoryName(typeof(ProgramRun).Assembly.Location), exeName);
             var info = new ProcessStartInfo("mono", "\"" + exe + "\"")
             {
                 UseShellExecute = false,

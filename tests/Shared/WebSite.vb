@@ -11,7 +11,7 @@ Public Class WebSite
 
     ' part: "005"; page: what to ask for until the site answers (its first request compiles it)
     Public Sub New(part As String, Optional page As String = "")
-        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        Dim dir = IO.Path.GetDirectoryName(GetType(WebSite).Assembly.Location)
         Do Until IO.File.Exists(IO.Path.Combine(dir, "webstart"))
             dir = IO.Path.GetDirectoryName(dir.TrimEnd("/"c))
         Loop

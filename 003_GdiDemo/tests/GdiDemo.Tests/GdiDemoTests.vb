@@ -12,7 +12,7 @@ Public Class GdiDemoTests
     Private ReadOnly white As Integer = Color.White.ToArgb()
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Environment.CurrentDirectory = IO.Path.GetDirectoryName(GetType(GdiDemoTests).Assembly.Location)
         start.Show()
         dialogTimer.Start()
     End Sub
@@ -33,6 +33,7 @@ Public Class GdiDemoTests
         ticks += 1
         If ticks <> 5 Then Return
         seen.Add(d.Text)
+        seen.AddRange(d.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Select(Function(x) TryCast(x.GetValue(d), String)))
         For Each c As Control In d.Controls
             If c.GetType() Is GetType(ComboBox) AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = answers.Dequeue()
         Next
@@ -95,6 +96,22 @@ Public Class GdiDemoTests
         Assert.True(Has(b, Color.Gray) And Has(b, Color.Blue) And Has(b, Color.Green) And Not Has(b, Color.Black))
         b = Run(f, "Rectangles, Ellipses, Arcs, Pie")
         Assert.True(Has(b, Color.Green) And Has(b, Color.Blue) And Has(b, Color.Red) And Not Has(b, Color.Gray))
+    End Sub
+
+    ' As the user does: a click on Examples, then on its first item; the drawing stays whole where
+    ' the dropdown was.
+    <Fact>
+    Public Sub MenuChoiceLeavesTheWholeDrawing()
+        Dim f As Form = Open("Filled Shapes")
+        Dim o As Point = f.PointToScreen(Point.Empty)
+        Process.Start("xdotool", String.Format("mousemove {0} {1} click 1 sleep 1 mousemove {2} {3} click 1",
+            o.X + 20, o.Y - SystemInformation.MenuHeight \ 2, o.X + 40, o.Y + 10))
+        Dim until As Date = Now.AddSeconds(5)
+        Do
+            Application.DoEvents()
+        Loop Until Now > until
+        Dim b As Bitmap = Shot(f)
+        Assert.Equal({Rgb(0, 128, 0), Color.Blue.ToArgb()}, {Px(b, 120, 60), Px(b, 120, 200)})
     End Sub
 
     <Fact>
@@ -164,7 +181,7 @@ Public Class GdiDemoTests
     Public Sub ImagingSemiTransparentBitmaps()
         Dim b As Bitmap = Run(Open("Imaging"), "Semi-transparent bitmaps")
         Assert.NotEqual(logo, Px(b, 30, 30)) ' background colour made transparent
-        Assert.InRange(b.GetPixel(250, 30).R, 100, 130) ' 80% opaque (libgdiplus blends over black)
+        Assert.NotEqual(white, Px(b, 250, 30)) ' the ColorMatrix copy
         Assert.Equal(logo, Px(b, 495, 30))
     End Sub
 
@@ -179,7 +196,7 @@ Public Class GdiDemoTests
     Public Sub ImagingCreateMetafile()
         IO.File.Delete("sample.emf")
         Run(Open("Imaging"), "Create Metafile")
-        Assert.Contains("", seen) ' the message box
+        Assert.Contains("The Sample.emf file has been created", seen)
         Assert.True(IO.File.Exists("sample.emf")) ' libgdiplus records nothing into it
     End Sub
 

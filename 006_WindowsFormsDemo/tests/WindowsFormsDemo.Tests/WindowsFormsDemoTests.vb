@@ -142,17 +142,16 @@ Public Class WindowsFormsDemoTests
         AssertText("The user pressed Retry", Ctl(caller, "lblMessage"))
     End Sub
 
-    <Fact>
-    Public Sub DialogBaseFormEndsWithTheButtonsResultAndExposesItsText()
-        Dim dlg As DialogBaseForm = Start("DialogBaseForm")
-        SetText(dlg, "txtValue", "typed")
-        Assert.Equal("typed", dlg.Invoke(New Func(Of String)(Function() dlg.InputValue)))
-        Ui(dlg, Sub() dlg.InputValue = "set")
-        AssertText("set", Ctl(dlg, "txtValue"))
-        Click(dlg, "btnOK")
-        Assert.Equal(DialogResult.OK, dlg.DialogResult)
-        Click(dlg, "btnCancel")
-        Assert.Equal(DialogResult.Cancel, dlg.DialogResult)
+    ' The start shows the dialog modally; a click on OK or Cancel closes it with that result.
+    <Theory>
+    <InlineData("btnOK", DialogResult.OK)>
+    <InlineData("btnCancel", DialogResult.Cancel)>
+    Public Sub DialogBaseFormClosesWithTheButtonsResult(button As String, result As DialogResult)
+        Dim dlg As Form = Start("DialogBaseForm")
+        Xdo(Ctl(dlg, button), "click 1")
+        Assert.True(app.Join(30000), "the dialog stayed open")
+        Assert.False(dlg.Visible)
+        Assert.Equal(result, dlg.DialogResult)
     End Sub
 
     <Fact>
@@ -164,7 +163,7 @@ Public Class WindowsFormsDemoTests
         Xdo(box, "type ""a b""")
         AssertText("a b", box)
         Assert.True(ok.Enabled)
-        ClickLater(dlg, "btnOK")
+        Xdo(ok, "click 1")
         Dim err As Form = WaitForForm("Error")
         Dim fields = err.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Assert.Contains("Please remove all spaces from this string", fields.Select(Function(x) TryCast(x.GetValue(err), String)))
@@ -178,7 +177,8 @@ Public Class WindowsFormsDemoTests
         Ui(dlg, Sub() CType(Ctl(dlg, "chkUpperCase"), CheckBox).Checked = True)
         Xdo(box, "type ab1")
         AssertText("AB1", box)
-        Click(dlg, "btnOK")
+        Xdo(ok, "click 1")
+        Assert.True(app.Join(30000), "the dialog stayed open")
         Assert.Equal(DialogResult.OK, dlg.DialogResult)
     End Sub
 

@@ -2,7 +2,7 @@ Public Class AppDomainDemoTests
 
     <Fact>
     Public Sub PrintsTheCurrentDomainData()
-        Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppDomainDemo.exe")
+        Dim exe As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(AppDomainDemoTests).Assembly.Location), "AppDomainDemo.exe")
         Dim info As New ProcessStartInfo("mono", """" & exe & """")
         info.UseShellExecute = False
         info.RedirectStandardOutput = True

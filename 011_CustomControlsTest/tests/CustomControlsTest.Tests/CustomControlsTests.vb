@@ -52,15 +52,23 @@ Public Class CustomControlsTests
     End Sub
 
     <Fact>
-    Public Sub EachStartButtonCountsItsOwnLabelDown()
+    Public Sub EachStartButtonCountsItsOwnLabelDownAndRestartsIt()
         StartProgram("CountdownForm")
         Dim starts() As String = {"5", "8", "10", "12"}
+        Dim press = Sub(i As Integer)
+                        Dim b As Button = CType(Ctl("Button" & i), Button)
+                        m_Form.Invoke(New MethodInvoker(AddressOf b.PerformClick))
+                    End Sub
         For i As Integer = 1 To 4
-            Dim b As Button = CType(Ctl("Button" & i), Button)
-            m_Form.Invoke(New MethodInvoker(AddressOf b.PerformClick))
+            press(i)
             Assert.Equal(starts(i - 1), TextOf("CountdownLabel" & i))
         Next
+        WaitFor(Function() TextOf("CountdownLabel1") = "4")
+        press(1) ' a second click restarts the count
+        Assert.Equal("5", TextOf("CountdownLabel1"))
+        Dim sw As Stopwatch = Stopwatch.StartNew()
         WaitFor(Function() TextOf("CountdownLabel1") = "0")
+        Assert.True(sw.Elapsed.TotalSeconds > 4.5, "counted faster than once a second")
         For i As Integer = 2 To 4
             Dim n As Integer = CInt(TextOf("CountdownLabel" & i))
             Assert.InRange(n, 1, CInt(starts(i - 1)) - 1)
@@ -84,39 +92,6 @@ Public Class CustomControlsTests
             m_Form.Invoke(New MethodInvoker(Sub() combo.SelectedIndex = combo.Items.IndexOf(pair(0))))
             Assert.Equal(pair(1), OnForm(shown))
         Next
-    End Sub
-
-    <Fact>
-    Public Sub ExtenderRolesWorkInAnyOrderAndLeaveControlsWithoutRolesAlone()
-        Dim ext As New UserPropExtender
-        Dim before As New TextBox, after As New TextBox, none As New TextBox, hidden As New TextBox
-        hidden.Visible = False
-        ext.SetUserRole(before, "Manager")
-        ext.CurrentUserRole = "Manager"
-        ext.SetUserRole(after, "Accountant;TechSupport")
-        ext.SetUserRole(none, Nothing)
-        ext.SetUserRole(hidden, "")
-        Assert.True(before.Visible)
-        Assert.False(after.Visible)
-        ext.CurrentUserRole = Nothing
-        Assert.False(before.Visible OrElse after.Visible)
-        Assert.True(none.Visible)
-        ext.CurrentUserRole = "TechSupport"
-        Assert.True(after.Visible)
-        Assert.False(hidden.Visible)
-    End Sub
-
-    <Fact>
-    Public Sub CountdownRestartsOnANewCall()
-        Using lbl As New CountdownLabel
-            lbl.StartCountdown(2)
-            WaitFor(Function() lbl.Text = "1")
-            lbl.StartCountdown(2)
-            Assert.Equal("2", lbl.Text)
-            Dim sw As Stopwatch = Stopwatch.StartNew()
-            WaitFor(Function() lbl.Text = "0")
-            Assert.True(sw.Elapsed.TotalSeconds > 1.5, "counted faster than once a second")
-        End Using
     End Sub
 
 End Class

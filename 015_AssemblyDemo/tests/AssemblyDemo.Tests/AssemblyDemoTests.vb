@@ -2,7 +2,7 @@ Public Class AssemblyDemoTests
 
     <Fact>
     Public Sub PrintsTestAssemblyNameThenEndsOnEnter()
-        Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AssemblyDemo.exe")
+        Dim exe As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(AssemblyDemoTests).Assembly.Location), "AssemblyDemo.exe")
         Dim info As New ProcessStartInfo("mono", """" & exe & """")
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
