@@ -166,8 +166,13 @@ Public Class DataListForm
 
 
     Private Sub btnDisplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisplay.Click
-        ' Get info about files in the specified folder
-        Dim path As String = txtPath.Text
+        ' Get info about files in the specified folder, taken relative to the site's folder;
+        ' a folder outside the site is refused
+        Dim root As String = System.IO.Path.GetFullPath(Request.PhysicalApplicationPath)
+        Dim path As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(root, txtPath.Text))
+        If Not (path & System.IO.Path.DirectorySeparatorChar).StartsWith(root) Then
+            Throw New HttpException(403, "The folder must lie inside the site's folder")
+        End If
         Dim listOfFiles As New ArrayList(100)
         Dim fileName As String
 

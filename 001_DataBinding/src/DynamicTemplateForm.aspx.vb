@@ -73,16 +73,18 @@ Public Class DynamicTemplateForm
         ' open.
         con = New OleDb.OleDbConnection(ConnStrings.OledbPubsConnString)
         con.Open()
+        Try
+            cmdSelect = New OleDb.OleDbCommand("SELECT * FROM Titles", con)
+            dr = cmdSelect.ExecuteReader()
 
-        cmdSelect = New OleDb.OleDbCommand("SELECT * FROM Titles", con)
-        dr = cmdSelect.ExecuteReader()
+            DataList1.DataSource = dr
+            DataList1.DataBind()
 
-        DataList1.DataSource = dr
-        DataList1.DataBind()
-
-        ' The reader is closed before the connection it occupies.
-        dr.Close()
-        con.Close()
+            ' The reader is closed before the connection it occupies.
+            dr.Close()
+        Finally
+            con.Close()
+        End Try
     End Sub
 
     ''' <summary>

@@ -104,51 +104,53 @@ Public Class PagingForm
 
     Sub BindDataGrid()
         Dim con As OleDb.OleDbConnection
+        Dim ds As DataSet
         con = New OleDb.OleDbConnection(ConnStrings.BiblioConnString)
         con.Open()
 
-        ' The count is queried only on the first request; later requests rely on the grid keeping
-        ' VirtualItemCount across postbacks.
-        If Not IsPostBack Then
-            ' get count
-            Dim cmdCount As OleDb.OleDbCommand
-            cmdCount = New OleDb.OleDbCommand("SELECT COUNT(*) FROM Titles", con)
-            dgrTitles.VirtualItemCount = CInt(cmdCount.ExecuteScalar())
-        End If
+        Try
+            ' The count is queried only on the first request; later requests rely on the grid keeping
+            ' VirtualItemCount across postbacks.
+            If Not IsPostBack Then
+                ' get count
+                Dim cmdCount As OleDb.OleDbCommand
+                cmdCount = New OleDb.OleDbCommand("SELECT COUNT(*) FROM Titles", con)
+                dgrTitles.VirtualItemCount = CInt(cmdCount.ExecuteScalar())
+            End If
 
-        ' grab one page worth of records
-        Dim comm As String = "SELECT Titles.*, Publishers.Name " & _
-                    "As PubName FROM Titles INNER JOIN Publishers " & _
-                    "ON Titles.PubId=Publishers.PubId"
+            ' grab one page worth of records
+            Dim comm As String = "SELECT Titles.*, Publishers.Name " & _
+                        "As PubName FROM Titles INNER JOIN Publishers " & _
+                        "ON Titles.PubId=Publishers.PubId"
 
-        ' if sorting in effect, must add to SQL statement
-        ' stored this directly in the grid using an attribute
-        Dim sort As String
-        sort = dgrTitles.Attributes("SortExpr")
-        If Not sort Is Nothing AndAlso sort.ToString <> "" Then
-            ' PubName is only a column alias, so it is swapped for the real column: "PubName DESC"
-            ' becomes "Publishers.Name DESC". Substring(7) keeps whatever follows the
-            ' seven-character name.
-            If sort.StartsWith("PubName") Then sort = "Publishers.Name" + sort.Substring(7)   'Adding table name prefix to avoid collision
+            ' if sorting in effect, must add to SQL statement
+            ' stored this directly in the grid using an attribute
+            Dim sort As String
+            sort = dgrTitles.Attributes("SortExpr")
+            If Not sort Is Nothing AndAlso sort.ToString <> "" Then
+                ' PubName is only a column alias, so it is swapped for the real column: "PubName DESC"
+                ' becomes "Publishers.Name DESC". Substring(7) keeps whatever follows the
+                ' seven-character name.
+                If sort.StartsWith("PubName") Then sort = "Publishers.Name" + sort.Substring(7)   'Adding table name prefix to avoid collision
 
-            comm += " ORDER BY " & sort
-        End If
+                comm += " ORDER BY " & sort
+            End If
 
-        Dim ds As DataSet
-        Dim cmd As OleDb.OleDbDataAdapter
-        ds = New DataSet()
-        ' Fill skips CurrentPageIndex * PageSize rows and keeps the next PageSize; page index 2 at
-        ' 10 per page takes records 20 to 29.
-        cmd = New OleDb.OleDbDataAdapter(comm, con)
-        ' *** Fill
-        ' this special form of fill retrieves only rows from
-        ' starting at the specified record, and for the specified
-        ' number of records
-        cmd.Fill(ds, dgrTitles.CurrentPageIndex * dgrTitles.PageSize, _
-                dgrTitles.PageSize, "Titles")
-
-        ' The DataSet holds the rows, so the grid binds after the connection is closed.
-        con.Close()
+            Dim cmd As OleDb.OleDbDataAdapter
+            ds = New DataSet()
+            ' Fill skips CurrentPageIndex * PageSize rows and keeps the next PageSize; page index 2 at
+            ' 10 per page takes records 20 to 29.
+            cmd = New OleDb.OleDbDataAdapter(comm, con)
+            ' *** Fill
+            ' this special form of fill retrieves only rows from
+            ' starting at the specified record, and for the specified
+            ' number of records
+            cmd.Fill(ds, dgrTitles.CurrentPageIndex * dgrTitles.PageSize, _
+                    dgrTitles.PageSize, "Titles")
+        Finally
+            ' The DataSet holds the rows, so the grid binds after the connection is closed.
+            con.Close()
+        End Try
 
         ' to page grid contents, only need to supply dataset -
         ' no need for datagrid control to be hidden

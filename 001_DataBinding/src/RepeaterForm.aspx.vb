@@ -39,21 +39,22 @@ Public Class RepeaterForm
             con = New OleDb.OleDbConnection(ConnStrings.BiblioConnString)
             cmd = New OleDb.OleDbCommand("SELECT * FROM Publishers", con)
             con.Open()
+            Try
+                ' A reader is forward-only and is used up by one bind, so the command is run again for
+                ' Repeater2. Each reader is closed before the next one opens on the same connection.
+                dr = cmd.ExecuteReader()
+                Repeater1.DataSource = dr
+                ' *** Databind
+                Repeater1.DataBind()
+                dr.Close()
 
-            ' A reader is forward-only and is used up by one bind, so the command is run again for
-            ' Repeater2. Each reader is closed before the next one opens on the same connection.
-            dr = cmd.ExecuteReader()
-            Repeater1.DataSource = dr
-            ' *** Databind
-            Repeater1.DataBind()
-            dr.Close()
-
-            dr = cmd.ExecuteReader()
-            Repeater2.DataSource = dr
-            Repeater2.DataBind()
-            dr.Close()
-
-            con.Close()
+                dr = cmd.ExecuteReader()
+                Repeater2.DataSource = dr
+                Repeater2.DataBind()
+                dr.Close()
+            Finally
+                con.Close()
+            End Try
 
         End If
     End Sub

@@ -51,7 +51,7 @@ Partial Public Class Imaging
         With OpenFileDialog1
             .Title = "Select source image"
             .Filter = "Image files|*.bmp;*.jpg;*.jpeg;*.gif;*.png;*.exif;*.tif;*.tiff"
-            If .ShowDialog() <> DialogResult.OK Then Exit Sub
+            If .ShowDialog() <> DialogResult.OK Then gr.Dispose() : Exit Sub
 
             bmp = New Bitmap(.FileName)
             gr.DrawImage(bmp, 0, 0)
@@ -242,7 +242,7 @@ Partial Public Class Imaging
             For y = 0 To bmp3.Height - 1
                 Dim oldClr As Color = bmp3.GetPixel(x, y)
                 Dim newClr As Color = Color.FromArgb( _
-                        x / bmp3.Width * 256, oldClr)
+                        x * 256 \ bmp3.Width, oldClr)
                 bmp3.SetPixel(x, y, newClr)
             Next
         Next

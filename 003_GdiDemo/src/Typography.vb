@@ -97,6 +97,7 @@ Partial Public Class Typography
         arialItalicAndUnderlineFont.Dispose()
         arialInMillimetersFont.Dispose()
         courierFont.Dispose()
+        courierFontFamily.Dispose()
         g.Dispose()
 
         ' *** The GetHeight method takes an optional DPI parameter that defaults to 
@@ -117,7 +118,8 @@ Partial Public Class Typography
         g.Clear(Color.White)
 
         ' create a TextureBrush object
-        Dim tb As New TextureBrush(Image.FromFile("greenstone.bmp"))
+        Dim img As Image = Image.FromFile("greenstone.bmp")
+        Dim tb As New TextureBrush(img)
         ' create a font
         Dim f As New Font("Arial", 50, FontStyle.Bold, GraphicsUnit.Millimeter)
 
@@ -128,6 +130,7 @@ Partial Public Class Typography
         ' release all resources
         f.Dispose()
         tb.Dispose()
+        img.Dispose()
         g.Dispose()
     End Sub
 

@@ -48,7 +48,9 @@ Public Class SampleService
 
     <WebMethod(CacheDuration:=10)> Public Function GetTime(ByVal arg As Integer) As DateTime
         ' Increment counter
+        Application.Lock()
         Application("GetTimeCounter") = GetTimeCounter() + 1
+        Application.UnLock()
 
         Return DateTime.Now
     End Function
@@ -96,7 +98,7 @@ Public Class SampleService
     Public Function GetDocument(ByVal docname As String) As Document
         ' Return the appropriate Invoice or PurchaseOrder object
         Dim d As Document
-        Select Case docname.ToLower()
+        Select Case LCase(docname)
             Case "invoice"
                 d = New Invoice
             Case "purchaseorder"

@@ -54,7 +54,8 @@ Public Class TestPage
     End Sub
 
     Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
-        ' Non-numeric text throws here. Numbers below 1 are ignored by PageCount.
-        pbar.PageCount = CType(txtPages.Text, Integer)
+        ' Text that is not a whole number is ignored. Numbers below 1 are ignored by PageCount.
+        Dim count As Integer
+        If Integer.TryParse(txtPages.Text, count) Then pbar.PageCount = count
     End Sub
 End Class

@@ -74,6 +74,7 @@ Public Class CallerForm
         Else
             lblMessage.Text = "The end user canceled the action"
         End If
+        frm.Dispose()
 
     End Sub
 

@@ -179,7 +179,7 @@ Partial Class MenuForm
         'mnuFileExit
         '
         Me.mnuFileExit.Index = 5
-        Me.mnuFileExit.Shortcut = System.Windows.Forms.Shortcut.CtrlX
+        Me.mnuFileExit.Shortcut = System.Windows.Forms.Shortcut.CtrlQ
         Me.mnuFileExit.Text = "E&xit"
         '
         'mnuEditCopy
@@ -213,7 +213,7 @@ Partial Class MenuForm
         'mnuFileSaveAs
         '
         Me.mnuFileSaveAs.Index = 3
-        Me.mnuFileSaveAs.Shortcut = System.Windows.Forms.Shortcut.CtrlA
+        Me.mnuFileSaveAs.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftS
         Me.mnuFileSaveAs.Text = "Save &As"
         '
         'mnuFileSep

@@ -61,6 +61,7 @@ Module Module1
         Dim Obj As ObjectHandle
         ' The object lives in the new domain; the handle must be unwrapped to reach it.
         Obj = domain.CreateInstanceFrom(AssemblyName, "Person")
+        AppDomain.Unload(domain)
     End Sub
 
 

@@ -51,7 +51,9 @@ Public Class SampleService
     <WebMethod(CacheDuration:=10)> _
     Public Function GetTime(ByVal arg As Integer) As Date
 
+        Application.Lock()
         Application("GetTimeCounter") = GetTimeCounter() + 1
+        Application.UnLock()
         Return Date.Now
 
     End Function
@@ -105,7 +107,7 @@ Public Class SampleService
     <SoapInclude(GetType(Invoice))> _
     <SoapInclude(GetType(PurchaseOrder))> _
     Public Function GetDocument(ByVal docname As String) As Document
-        Select Case docname.ToLower
+        Select Case LCase(docname)
             Case "invoice"
                 Return New Invoice
             Case "purchaseorder"

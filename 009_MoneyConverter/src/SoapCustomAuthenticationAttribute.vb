@@ -125,7 +125,7 @@ Friend Class SoapCustomAuthentication
     'Perform authentication
     Private Function EvalSubscriptionLevel(ByVal message As SoapMessage) As Integer
         Dim h As SoapHeader
-        Dim writer As StreamWriter = New StreamWriter("c:\yyyy.txt", True)
+        Dim writer As StreamWriter = New StreamWriter(Path.Combine(Path.GetTempPath(), "yyyy.txt"), True)
         writer.WriteLine("headers = " & message.Headers.Count)
         writer.Flush()
         writer.Close()

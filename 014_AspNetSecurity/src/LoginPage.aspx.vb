@@ -48,17 +48,19 @@ Public Class LoginPage
 	Public Function AuthenticateUser(ByVal username As String, ByVal password As String) As Boolean
 		Dim pwdConnection As New OleDbConnection(PasswordDBConnString)
 		pwdConnection.Open()
+		Try
+			Dim command As New OleDbCommand("SELECT * FROM Users WHERE UserName=?", pwdConnection)
+			command.Parameters.Add("username", username)
+			Dim reader As OleDbDataReader = command.ExecuteReader(CommandBehavior.SingleRow)
 
-		Dim command As New OleDbCommand("SELECT * FROM Users WHERE UserName=?", pwdConnection)
-		command.Parameters.Add("username", username)
-		Dim reader As OleDbDataReader = command.ExecuteReader(CommandBehavior.SingleRow)
+			If reader.Read Then
+				If reader("Password") = password Then AuthenticateUser = True
+			End If
 
-		If reader.Read Then
-			If reader("Password") = password Then AuthenticateUser = True
-		End If
-
-		reader.Close()
-		pwdConnection.Close()
+			reader.Close()
+		Finally
+			pwdConnection.Close()
+		End Try
 	End Function
 
 	Public Function RedirectFromLoginPageEx(ByVal username As String, ByVal persistentCookie As Boolean, Optional ByVal expirationDays As Integer = -1) As Boolean

@@ -65,8 +65,8 @@ Public Class Multiplier
 
   Protected Overrides Sub Render(ByVal output As System.Web.UI.HtmlTextWriter)
     Me.EnsureChildControls()
-    Me.RenderChildren(output)
     Me.AdjustControlWidth()
+    Me.RenderChildren(output)
   End Sub
 
   Private Sub AdjustControlWidth()

@@ -78,8 +78,8 @@ Public Class MultiplierEx
 
   Protected Overrides Sub Render(ByVal output As System.Web.UI.HtmlTextWriter)
     Me.EnsureChildControls()
-    Me.RenderChildren(output)
     Me.AdjustControlWidth()
+    Me.RenderChildren(output)
   End Sub
 
   Private Sub AdjustControlWidth()

@@ -153,28 +153,38 @@ Public Class DataBindingTests
 
     <Fact>
     Public Sub DataListListsAFoldersImageFilesAndTheTickedNames()
-        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "DataBindingTests-" & Guid.NewGuid().ToString("N"))
+        ' a folder of the site (the part's src/ folder), typed relative to it
+        Dim name = "DataBindingTests-" & Guid.NewGuid().ToString("N")
+        Dim dir = IO.Path.Combine(IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Site).Assembly.Location),
+                                                                       "..", "..", "..", "..", "..", "src")), name)
         IO.Directory.CreateDirectory(dir)
-        For Each f In {"a.gif", "b.JPG", "c.ico", "d.bmp", "e.jpeg", "f.png", "g.txt"}
-            IO.File.WriteAllText(IO.Path.Combine(dir, f), "")
-        Next
-        Open("HyperLink4")
-        s.PostBack("", "", "txtPath", dir, "btnDisplay", "Display image files")
-        For Each f In {"a.gif", "b.JPG", "c.ico", "d.bmp", "e.jpeg"}
-            Assert.Contains(""">" & f & "</label>", s.LastPage)
-        Next
-        Assert.DoesNotContain("f.png", s.LastPage)
-        Assert.DoesNotContain("g.txt", s.LastPage)
-        s.PostBack("", "", Find("name=""([^""]+)"" /><label [^>]*>a.gif<", s.LastPage), "on",
-                   Find("name=""([^""]+)"" /><label [^>]*>d.bmp<", s.LastPage), "on", "btnDisplayFileNames", "Display selected file names")
-        Assert.Contains("<br>" & IO.Path.Combine(dir, "a.gif"), s.LastPage)
-        Assert.Contains("<br>" & IO.Path.Combine(dir, "d.bmp"), s.LastPage)
-        Assert.DoesNotContain("<br>" & IO.Path.Combine(dir, "b.JPG"), s.LastPage)
-        ' a folder that is not there gives an error page, and the site goes on
-        s.PostBack("", "", "txtPath", IO.Path.Combine(dir, "missing"), "btnDisplay", "Display image files")
-        Assert.Contains("DirectoryNotFoundException", s.LastPage)
-        Open("HyperLink4")
-        IO.Directory.Delete(dir, True)
+        Try
+            For Each f In {"a.gif", "b.JPG", "c.ico", "d.bmp", "e.jpeg", "f.png", "g.txt"}
+                IO.File.WriteAllText(IO.Path.Combine(dir, f), "")
+            Next
+            Open("HyperLink4")
+            s.PostBack("", "", "txtPath", name, "btnDisplay", "Display image files")
+            For Each f In {"a.gif", "b.JPG", "c.ico", "d.bmp", "e.jpeg"}
+                Assert.Contains(""">" & f & "</label>", s.LastPage)
+            Next
+            Assert.DoesNotContain("f.png", s.LastPage)
+            Assert.DoesNotContain("g.txt", s.LastPage)
+            s.PostBack("", "", Find("name=""([^""]+)"" /><label [^>]*>a.gif<", s.LastPage), "on",
+                       Find("name=""([^""]+)"" /><label [^>]*>d.bmp<", s.LastPage), "on", "btnDisplayFileNames", "Display selected file names")
+            Assert.Contains("<br>" & IO.Path.Combine(dir, "a.gif"), s.LastPage)
+            Assert.Contains("<br>" & IO.Path.Combine(dir, "d.bmp"), s.LastPage)
+            Assert.DoesNotContain("<br>" & IO.Path.Combine(dir, "b.JPG"), s.LastPage)
+            ' a folder that is not there gives an error page, and the site goes on
+            s.PostBack("", "", "txtPath", IO.Path.Combine(dir, "missing"), "btnDisplay", "Display image files")
+            Assert.Contains("DirectoryNotFoundException", s.LastPage)
+            ' and one outside the site is refused
+            Open("HyperLink4")
+            s.PostBack("", "", "txtPath", IO.Path.Combine(name, "..", ".."), "btnDisplay", "Display image files")
+            Assert.Contains("The folder must lie inside the site", s.LastPage)
+            Open("HyperLink4")
+        Finally
+            IO.Directory.Delete(dir, True)
+        End Try
     End Sub
 
     <Fact>

@@ -60,11 +60,16 @@ Public Class TestPageTests
     End Sub
 
     <Fact>
-    Public Sub UpdateSetsThePageCountAndIgnoresCountsBelowOne()
+    Public Sub UpdateSetsThePageCountAndIgnoresCountsBelowOneOrNotANumber()
         Click("btnUpdate", "txtPages", "3")
         Click("PagingBar1$btnLast")
         Assert.Equal({3}, Pages())
         Click("btnUpdate", "txtPages", "0")
+        Click("PagingBar1$btnFirst")
+        Click("PagingBar1$btnLast")
+        Assert.Equal({3}, Pages())
+        Click("btnUpdate", "txtPages", "many")
+        Assert.Equal(200, site.LastStatus)
         Click("PagingBar1$btnFirst")
         Click("PagingBar1$btnLast")
         Assert.Equal({3}, Pages())

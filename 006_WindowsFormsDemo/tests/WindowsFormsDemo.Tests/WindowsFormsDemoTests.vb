@@ -211,6 +211,11 @@ Public Class WindowsFormsDemoTests
         AssertText("", t1)
         choose("t")
         AssertText(Date.Today.ToString(), t1)
+        ' Ctrl+A and Ctrl+X stay the text box's own (select all, cut): no menu shortcut takes them
+        SetText(f, "lblStatus", "")
+        Xdo(t1, "key ctrl+a ctrl+x")
+        AssertText("", t1)
+        Assert.Equal("", TextOf(status))
 
         Click(f, "btnCreatePopupMenu")
         Dim t2 As TextBox = Ctl(f, "TextBox2")
