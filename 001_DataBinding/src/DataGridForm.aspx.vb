@@ -63,13 +63,13 @@ Public Class DataGridForm
         ' Check if dgrTitles.Attributes("SortExpr") has value, and if it
         ' does then assume we have to sort the view reference
         Dim strSort As String
-        strSort = CType(Me.dgrTitles.Attributes("SortExpr"), String)
+        strSort = Me.dgrTitles.Attributes("SortExpr")
         If Not strSort Is Nothing Then
-            If strSort.ToString.Length > 0 Then
+            If strSort.Length > 0 Then
                 ' SortExpr has value; we have to sort the DataView
                 ' Bind the DataGrid to Sortable DataView
                 With ds.Tables("Titles").DefaultView
-                    .Sort = strSort.ToString
+                    .Sort = strSort
                     Me.dgrTitles.DataSource = ds.Tables("Titles").DefaultView
                 End With
             End If
@@ -109,8 +109,6 @@ Public Class DataGridForm
     End Sub
 
     Private Sub dgrTitles_DeleteCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgrTitles.DeleteCommand
-        Dim dgi As DataGridItem = dgrTitles.Items(e.Item.ItemIndex)
-
         ' Get the related row in the Titles table
         Dim dr As DataRow = GetDataRow(dgrTitles.DataKeys.Item(e.Item.ItemIndex).ToString)
         dr.Delete()
@@ -198,10 +196,10 @@ Public Class DataGridForm
         Dim strSort As String
         Dim StrNewSort As String
 
-        strSort = CType(Me.dgrTitles.Attributes("SortExpr"), String)
+        strSort = Me.dgrTitles.Attributes("SortExpr")
         StrNewSort = e.SortExpression
 
-        If Not strSort Is Nothing AndAlso strSort.ToString = e.SortExpression Then
+        If Not strSort Is Nothing AndAlso strSort = e.SortExpression Then
             ' Same column sorted again...
             ' Append the keyword Desc to the sort expression
             StrNewSort &= " DESC"

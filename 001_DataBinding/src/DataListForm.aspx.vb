@@ -55,10 +55,10 @@ Public Class DataListForm
 
         If dlstBooks.EditItemIndex >= 0 Then
             ' If we are in edit mode, we have to bind the DropDownlist to a datasource
-            Dim dgi As DataListItem = dlstBooks.Items(dlstBooks.EditItemIndex)
+            Dim dli As DataListItem = dlstBooks.Items(dlstBooks.EditItemIndex)
             ' Get the dropdownlist and publishers control
-            Dim ddlPublishers As DropDownList = CType(dgi.FindControl("ddlPublishers"), DropDownList)
-            Dim litPubId As Literal = CType(dgi.FindControl("litPubId"), Literal)
+            Dim ddlPublishers As DropDownList = CType(dli.FindControl("ddlPublishers"), DropDownList)
+            Dim litPubId As Literal = CType(dli.FindControl("litPubId"), Literal)
 
             ' get the Publishers table and bind the combo to it
             Dim cmd2 As New System.Data.OleDb.OleDbCommand("SELECT pub_id, pub_name FROM Publishers", cn)

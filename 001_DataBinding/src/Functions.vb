@@ -6,10 +6,10 @@ Imports System.Web.UI.WebControls
 
 ' Utility functions that may be shared across classes
 Module Functions
-    ' anything in a webform such as TextBox or DropDownList
+    ' anything in a webform such as ListBox or DropDownList
     ' is derived from ListControl, which provides a consistent
     ' interface for selecting what to display
-    Function GetIndexFromValue2(ByVal lst As ListControl, _
+    Function GetIndexFromValue(ByVal lst As ListControl, _
                ByVal value As String) As Integer
         ' Returns the index of the first item whose Value matches exactly, case included, or -1
         ' when none does or the list is empty.
@@ -41,19 +41,19 @@ Module Functions
                ByVal id As String) As Control
         ' Depth first: a control is checked before its children, and the first match found is
         ' returned.
-        Dim top As Control
+        Dim child As Control
 
         ' look for matching id at this level
         If ctrl.ID = id Then
             Return ctrl
         Else
             ' recurse for each sub control
-            For Each top In ctrl.Controls
-                Dim recurseControl As Control = FindControlRecursive(top, id)
+            For Each child In ctrl.Controls
+                Dim recurseControl As Control = FindControlRecursive(child, id)
                 If Not recurseControl Is Nothing Then
                     Return recurseControl
                 End If
-            Next top
+            Next child
         End If
 
         ' not found, return nothing

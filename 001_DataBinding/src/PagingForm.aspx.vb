@@ -127,7 +127,7 @@ Public Class PagingForm
             ' stored this directly in the grid using an attribute
             Dim sort As String
             sort = dgrTitles.Attributes("SortExpr")
-            If Not sort Is Nothing AndAlso sort.ToString <> "" Then
+            If Not sort Is Nothing AndAlso sort <> "" Then
                 ' PubName is only a column alias, so it is swapped for the real column: "PubName DESC"
                 ' becomes "Publishers.Name DESC". Substring(7) keeps whatever follows the
                 ' seven-character name.
@@ -136,16 +136,16 @@ Public Class PagingForm
                 comm += " ORDER BY " & sort
             End If
 
-            Dim cmd As OleDb.OleDbDataAdapter
+            Dim da As OleDb.OleDbDataAdapter
             ds = New DataSet()
             ' Fill skips CurrentPageIndex * PageSize rows and keeps the next PageSize; page index 2 at
             ' 10 per page takes records 20 to 29.
-            cmd = New OleDb.OleDbDataAdapter(comm, con)
+            da = New OleDb.OleDbDataAdapter(comm, con)
             ' *** Fill
             ' this special form of fill retrieves only rows from
             ' starting at the specified record, and for the specified
             ' number of records
-            cmd.Fill(ds, dgrTitles.CurrentPageIndex * dgrTitles.PageSize, _
+            da.Fill(ds, dgrTitles.CurrentPageIndex * dgrTitles.PageSize, _
                     dgrTitles.PageSize, "Titles")
         Finally
             ' The DataSet holds the rows, so the grid binds after the connection is closed.
@@ -172,7 +172,7 @@ Public Class PagingForm
         Dim sortExpr As String
         sortExpr = e.SortExpression
         ' we are sorting by the order we are already sorted by
-        If Not sort Is Nothing AndAlso sort.ToString = e.SortExpression Then
+        If Not sort Is Nothing AndAlso sort = e.SortExpression Then
             ' for desc order, add "DESC". If already "DESC", toggle back
             'to "ASC" (default), which can be an empty string
             sortExpr = e.SortExpression + " DESC"
