@@ -17,7 +17,7 @@ Partial Public Class FilledShapes
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
-    Friend WithEvents mnuALphaBlending As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAlphaBlending As System.Windows.Forms.MenuItem
     Friend WithEvents mnuRegions As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPathGradientBrushes As System.Windows.Forms.MenuItem
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
@@ -42,7 +42,7 @@ Partial Public Class FilledShapes
         Me.mnuLinearGradientBrushes = New System.Windows.Forms.MenuItem()
         Me.mnuTextureBrushes = New System.Windows.Forms.MenuItem()
         Me.mnuRegions = New System.Windows.Forms.MenuItem()
-        Me.mnuALphaBlending = New System.Windows.Forms.MenuItem()
+        Me.mnuAlphaBlending = New System.Windows.Forms.MenuItem()
         Me.SuspendLayout()
         '
         'mnuPathGradientBrushes
@@ -77,7 +77,7 @@ Partial Public Class FilledShapes
         'MenuItem1
         '
         Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuRectangles, Me.mnuPolygons, Me.mnuBrushes, Me.mnuHatchBrushes, Me.mnuLinearGradientBrushes, Me.mnuTextureBrushes, Me.mnuPathGradientBrushes, Me.mnuRegions, Me.mnuALphaBlending})
+        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuRectangles, Me.mnuPolygons, Me.mnuBrushes, Me.mnuHatchBrushes, Me.mnuLinearGradientBrushes, Me.mnuTextureBrushes, Me.mnuPathGradientBrushes, Me.mnuRegions, Me.mnuAlphaBlending})
         Me.MenuItem1.Text = "Examples"
         '
         'mnuBrushes
@@ -105,10 +105,10 @@ Partial Public Class FilledShapes
         Me.mnuRegions.Index = 7
         Me.mnuRegions.Text = "Regions"
         '
-        'mnuALphaBlending
+        'mnuAlphaBlending
         '
-        Me.mnuALphaBlending.Index = 8
-        Me.mnuALphaBlending.Text = "Alpha Blending"
+        Me.mnuAlphaBlending.Index = 8
+        Me.mnuAlphaBlending.Text = "Alpha Blending"
         '
         'FilledShapes
         '

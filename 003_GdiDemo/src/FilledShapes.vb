@@ -196,7 +196,7 @@ Partial Public Class FilledShapes
         g.Dispose()
     End Sub
 
-    Private Sub mnuAlphaBlending_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuALphaBlending.Click
+    Private Sub mnuAlphaBlending_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAlphaBlending.Click
         System.Threading.Thread.Sleep(400)
         Application.DoEvents()
         Dim g As Graphics = Me.CreateGraphics()

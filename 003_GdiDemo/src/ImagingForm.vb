@@ -201,7 +201,7 @@ Partial Public Class Imaging
         ' intact below. Every pixel of exactly this color becomes transparent, so the grid shows
         ' through.
         bmp2.MakeTransparent( _
-            Color.FromArgb(CType(140, Integer), CType(195, Integer), CType(247, Integer)))
+            Color.FromArgb(140, 195, 247))
         gr.DrawImage(bmp2, 20, 20)
 
         ' solution using the ColorMatrix object

@@ -214,7 +214,7 @@ Partial Public Class Typography
             "Cell (2,1)" & tab & "Cell (2,2)" & tab & "Cell (2,3)" & newline
 
         ' create a Font object and a StringFormat object
-        Dim courierFont As New Font("Arial", 12)
+        Dim arialFont As New Font("Arial", 12)
         Dim format1 As New StringFormat
         ' create an array of interesting tab stops
         Dim tabs() As Single = {80, 140, 200}
@@ -224,8 +224,8 @@ Partial Public Class Typography
         format1.SetTabStops(0, tabs)
 
         ' print test and release resources
-        g.DrawString(message, courierFont, Brushes.Black, 20, 20, format1)
-        courierFont.Dispose()
+        g.DrawString(message, arialFont, Brushes.Black, 20, 20, format1)
+        arialFont.Dispose()
         g.Dispose()
     End Sub
 
