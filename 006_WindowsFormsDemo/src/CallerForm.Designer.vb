@@ -21,12 +21,12 @@ Partial Class CallerForm
     Friend WithEvents btnShowModeless As System.Windows.Forms.Button
     Friend WithEvents btnShowModal As System.Windows.Forms.Button
     Friend WithEvents btnMessageBox As System.Windows.Forms.Button
-    Friend WithEvents Button1btnShowOwned As System.Windows.Forms.Button
+    Friend WithEvents btnShowOwned As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.btnMessageBox = New System.Windows.Forms.Button
         Me.btnShowModal = New System.Windows.Forms.Button
         Me.lblMessage = New System.Windows.Forms.Label
-        Me.Button1btnShowOwned = New System.Windows.Forms.Button
+        Me.btnShowOwned = New System.Windows.Forms.Button
         Me.btnShowModeless = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
@@ -54,13 +54,13 @@ Partial Class CallerForm
         Me.lblMessage.Size = New System.Drawing.Size(280, 56)
         Me.lblMessage.TabIndex = 1
         '
-        'Button1btnShowOwned
+        'btnShowOwned
         '
-        Me.Button1btnShowOwned.Location = New System.Drawing.Point(32, 72)
-        Me.Button1btnShowOwned.Name = "Button1btnShowOwned"
-        Me.Button1btnShowOwned.Size = New System.Drawing.Size(280, 40)
-        Me.Button1btnShowOwned.TabIndex = 0
-        Me.Button1btnShowOwned.Text = "Show Modeless Owned Form"
+        Me.btnShowOwned.Location = New System.Drawing.Point(32, 72)
+        Me.btnShowOwned.Name = "btnShowOwned"
+        Me.btnShowOwned.Size = New System.Drawing.Size(280, 40)
+        Me.btnShowOwned.TabIndex = 0
+        Me.btnShowOwned.Text = "Show Modeless Owned Form"
         '
         'btnShowModeless
         '
@@ -74,7 +74,7 @@ Partial Class CallerForm
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 17)
         Me.ClientSize = New System.Drawing.Size(344, 309)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button1btnShowOwned, Me.btnMessageBox, Me.btnShowModal, Me.lblMessage, Me.btnShowModeless})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnShowOwned, Me.btnMessageBox, Me.btnShowModal, Me.lblMessage, Me.btnShowModeless})
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Name = "CallerForm"
         Me.Text = "CallerForm"

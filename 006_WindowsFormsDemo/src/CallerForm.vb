@@ -15,7 +15,7 @@ Public Class CallerForm
         ShowTheModelessForm()
     End Sub
 
-    Private Sub Button1btnShowOwned_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1btnShowOwned.Click
+    Private Sub btnShowOwned_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShowOwned.Click
         ShowTheOwnedForm()
     End Sub
 

@@ -40,12 +40,12 @@ Public Class MenuForm
         Next miChild
     End Sub
     Private Sub MenuItem_Select(ByVal sender As Object, ByVal e As EventArgs)
-        Dim mi As MenuItem = [sender]
+        Dim mi As MenuItem = sender
         ' The text keeps its "&" marker, so "&Open" becomes "Help message for &OPEN".
         lblStatus.Text = "Help message for " & mi.Text.ToUpper()
     End Sub
     Private Sub MenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim mi As MenuItem = [sender]
+        Dim mi As MenuItem = sender
         lblStatus.Text = mi.Text.ToUpper() & " has been selected"
     End Sub
     Private Sub mnuClearAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuClearAll.Click
@@ -67,7 +67,7 @@ Public Class MenuForm
     End Sub
     Public Function GetSourceTextBox(ByVal sender As Object) As TextBox
         '--- Returns reference to the ContextMenu source control
-        Dim mi As MenuItem = [sender]  'Cast sender reference
+        Dim mi As MenuItem = sender  'Cast sender reference
         ' Works only for items placed directly in a ContextMenu whose source control is a TextBox.
         ' A nested item's Parent is a MenuItem and the cast fails.
         Dim ctx As ContextMenu = mi.Parent
@@ -94,7 +94,7 @@ Public Class MenuForm
         Me.TextBox2.Text = "Right-click to display a popup menu"
     End Sub
     Private Sub ContextMenu_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim mnu As MenuItem = [sender]
+        Dim mnu As MenuItem = sender
         Dim txt As String = mnu.Text
 
         ' Dispatch depends on the captions set in CreateContextMenu, so renaming an item there

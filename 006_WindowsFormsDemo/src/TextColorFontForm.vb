@@ -14,14 +14,14 @@ Public Class TextColorFontForm
         ' fill the ComboBox with the names of all the known colors
         Dim sColorName As String
         Dim intIdx As Integer
-        Dim iColorNames() As String = [Enum].GetNames(GetType(KnownColor))
+        Dim sColorNames() As String = [Enum].GetNames(GetType(KnownColor))
 
         ' first entry in combo box, text is not a known color name
         cboKnownColors.Items.Add("<not a known color>")
 
         ' Index 0 holds the placeholder, so enum name i goes to list item i + 1.
-        For intIdx = 0 To iColorNames.Length - 1
-            sColorName = iColorNames(intIdx)
+        For intIdx = 0 To sColorNames.Length - 1
+            sColorName = sColorNames(intIdx)
             cboKnownColors.Items.Add(sColorName)
         Next
 
@@ -52,9 +52,9 @@ Public Class TextColorFontForm
 
         ' Setting Value from code does not raise Scroll, so this does not call back into
         ' ColorBar_Scroll. Each channel is 0 to 255, which fits the bars' Maximum.
-        tbarRed.Value = CInt(c.R)
-        tbarGreen.Value = CInt(c.G)
-        tbarBlue.Value = CInt(c.B)
+        tbarRed.Value = c.R
+        tbarGreen.Value = c.G
+        tbarBlue.Value = c.B
 
         ' Show the RGB values in label "Color Values"
         lblColor.Text = String.Format("Red={0}, Green={1}, Blue={2}", c.R, c.G, c.B)

@@ -96,8 +96,8 @@ Public Class WindowsFormsDemoTests
         AssertText("CalleeForm is closing" & vbCrLf & "  Name = Ann" & vbCrLf & "  Alias = Annie", msg)
         Assert.True(callee.IsDisposed)
 
-        Click(caller, "Button1btnShowOwned")
-        Click(caller, "Button1btnShowOwned")
+        Click(caller, "btnShowOwned")
+        Click(caller, "btnShowOwned")
         Dim first As Form = WaitForForm("Callee Form #1")
         Dim second As Form = WaitForForm("Callee Form #2")
         Assert.Same(caller, second.Owner)
