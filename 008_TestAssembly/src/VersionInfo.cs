@@ -12,8 +12,8 @@ namespace TestAssembly
             get
             {
                 // Returns the assembly containing this class, not the calling program's.
-                System.Reflection.Assembly _ass = System.Reflection.Assembly.GetExecutingAssembly();
-                return "FULLNAME = " + _ass.FullName;
+                System.Reflection.Assembly assembly = System.Reflection.Assembly.GetExecutingAssembly();
+                return "FULLNAME = " + assembly.FullName;
             }
         }
     }

@@ -15,9 +15,9 @@ Public Class ExtenderForm
     ''' Setting the index here also raises cboRole_SelectedIndexChanged, so the role is cleared on
     ''' load.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ExtenderForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' set the combo to index = 0, so that the form shows only
-        ' those controls without a Getrole
+        ' those controls without a user role
         Me.cboRole.SelectedIndex = 0
 
     End Sub
